@@ -48,7 +48,7 @@ Partial Public Class OEUpdtSLS
                         If dtTemp.Rows.Count >= 1 Then
                             ' A null iscancel counts as not cancelled, and any value above zero
                             ' counts as cancelled.
-                            isCancel.Visible = IIf(IsDBNull(dtTemp.Rows(0)("iscancel")), False, IIf(dtTemp.Rows(0)("iscancel") <= 0, False, True))
+                            isCancel.Visible = If(IsDBNull(dtTemp.Rows(0)("iscancel")), False, IIf(dtTemp.Rows(0)("iscancel") <= 0, False, True))
                             vochno.Text = "**NEW**"
                             ' An invoice started from an order is dated now, replacing the
                             ' mCurrDate set just above.
@@ -81,7 +81,7 @@ Partial Public Class OEUpdtSLS
                 mQuery = "Select * from glmast where brancode=" & sBranCode & " and vochtype='" & Replace(vochtype.Text, "'", "''") & "' and vochno='" & Replace(vochno.Text, "'", "''") & "' "
                 dtTemp1 = getdata(dsnCompType, dsnCompStr, mQuery)
                 If dtTemp1.Rows.Count >= 1 Then
-                    isCancel.Visible = IIf(IsDBNull(dtTemp1.Rows(0)("iscancel")), False, IIf(dtTemp1.Rows(0)("iscancel") <= 0, False, True))
+                    isCancel.Visible = If(IsDBNull(dtTemp1.Rows(0)("iscancel")), False, IIf(dtTemp1.Rows(0)("iscancel") <= 0, False, True))
                     vochno.Text = IIf(IsDBNull(dtTemp1.Rows(0)("vochno")), "", dtTemp1.Rows(0)("vochno"))
                     vochdate.Value = Format(dtTemp1.Rows(0)("vochdate"), sDtFormatMMM).ToString
                     corrcode.Text = IIf(IsDBNull(dtTemp1.Rows(0)("corrcode")), "", dtTemp1.Rows(0)("corrcode"))

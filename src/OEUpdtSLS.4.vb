@@ -563,4 +563,24 @@ Partial Public Class OEUpdtSLS
             .Refresh()
         End With
     End Sub
+
+    ''' <summary>
+    ''' Sets the grid up and fills it with the lines of the invoice on screen or, for a new invoice
+    ''' started from a sales order, with that order's lines.
+    ''' </summary>
+    Private Sub PopulateDataGridView()
+        Dim mType As String = vochtype.Text
+        Dim mNo As String = vochno.Text
+        SetupGridView()
+        If CurRec <= 0 And AddMode = vbNull And Len(Trim(sordno.Text)) > 0 Then
+            mType = "SOR"
+            mNo = sordno.Text
+        End If
+        mQuery = "select a.locacode,a.itemcode,a.remarks,b.packsize,a.qty,a.rate,a.amount,a.discpct,a.discamnt,a.staxpct,a.staxamnt,a.netamnt "
+        mQuery &= "from ictran a left join icitems b on b.itemcode=a.itemcode "
+        mQuery &= "where a.brancode=@p0 and a.vochtype=@p1 and a.vochno=@p2 order by a.tranno"
+        For Each r As DataRow In getdata(dsnCompType, dsnCompStr, mQuery, sBranCode, mType, mNo).Rows
+            DataGridView1.Rows.Add(New Object() {DataGridView1.Rows.Count + 1, r("locacode"), Nothing, r("itemcode"), Nothing, r("remarks"), r("packsize"), r("qty"), r("rate"), r("amount"), r("discpct"), r("discamnt"), r("staxpct"), r("staxamnt"), r("netamnt")})
+        Next
+    End Sub
 End Class
