@@ -15,19 +15,17 @@ End Class
 Public Class DataGridViewNumericTextBoxCell
     Inherits DataGridViewTextBoxCell
 
-    Public Overrides ReadOnly Property EditType As Type
-        Get
-            Return GetType(DataGridViewNumericTextBoxEditingControl)
-        End Get
-    End Property
-End Class
+    Public Overrides Sub InitializeEditingControl(ByVal rowIndex As Integer, ByVal initialFormattedValue As Object, ByVal dataGridViewCellStyle As DataGridViewCellStyle)
+        MyBase.InitializeEditingControl(rowIndex, initialFormattedValue, dataGridViewCellStyle)
+        ' The grid shares one editing text box among its text columns, so the key check is joined
+        ' to it once and looks at the column being edited.
+        RemoveHandler DataGridView.EditingControl.KeyPress, AddressOf EditingControl_KeyPress
+        AddHandler DataGridView.EditingControl.KeyPress, AddressOf EditingControl_KeyPress
+    End Sub
 
-Public Class DataGridViewNumericTextBoxEditingControl
-    Inherits DataGridViewTextBoxEditingControl
-
-    Protected Overrides Sub OnKeyPress(ByVal e As KeyPressEventArgs)
-        Dim mColumn As DataGridViewNumericTextBoxColumn = EditingControlDataGridView.CurrentCell.OwningColumn
+    Private Shared Sub EditingControl_KeyPress(ByVal sender As Object, ByVal e As KeyPressEventArgs)
+        Dim mColumn As DataGridViewNumericTextBoxColumn = TryCast(DirectCast(sender, IDataGridViewEditingControl).EditingControlDataGridView.CurrentCell.OwningColumn, DataGridViewNumericTextBoxColumn)
+        If mColumn Is Nothing Then Exit Sub
         If Not (Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or (e.KeyChar = "."c And mColumn.AllowDecimal)) Then e.Handled = True
-        MyBase.OnKeyPress(e)
     End Sub
 End Class

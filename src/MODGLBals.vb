@@ -33,7 +33,7 @@ Module MODGLBals
         sCompgstno = mSet("sCompgstno")
         sCompntnno = mSet("sCompntnno")
         sCompSRBNo = mSet("sCompSRBNo")
-        sLinkDoc = IIf(args.Length > 0, args(0), "")
+        sLinkDoc = If(args.Length > 0, args(0), "")
         Application.EnableVisualStyles()
         Application.Run(New OEUpdtSLS)
     End Sub
