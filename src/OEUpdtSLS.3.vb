@@ -307,5 +307,71 @@ Partial Public Class OEUpdtSLS
         End If
     End Sub
 
+    Private Sub cmdSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
+        TabControl1.SelectedTab = TabPage1
+        Dim mProjCode As Object
+
+        ' Only a new or edited document is saved, and only with a customer.
+        If AddMode < vbNull Then Exit Sub
+        If Len(Trim(corrcode.Text)) <= 0 Then
+            MsgBox("Invalid Customer Id, please enter a valid one!")
+            corrcode.Focus()
+            Exit Sub
+        End If
+        misErrors = vbEmpty
+        mErrMessage = ""
+        ' A new document takes the next number of its month, e.g. 26120001 then 26120002. An
+        ' edited one keeps its number; its header is updated and its lines and ledger line are
+        ' written again. Both statements take the same values in the same order.
+        If CurRec <= 0 Then
+            vochno.Text = Format(vochdate.Value, "yyMM") & Format(GLGetNextDocNo(vochtype.Text, "glmast", Format(vochdate.Value, "yyMM")), "0000")
+            mQuery = "Insert into glmast (invctype,staxinvno,staxinvnumber,srbinvno,srbinvnumber,vochdate,corrcode,prtyname,refno,remarks,sordno,projcode,brancode,vochtype,vochno) "
+            mQuery = mQuery & "values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14)"
+        Else
+            mQuery = "Update glmast set invctype=@p0,staxinvno=@p1,staxinvnumber=@p2,srbinvno=@p3,srbinvnumber=@p4,vochdate=@p5,"
+            mQuery = mQuery & "corrcode=@p6,prtyname=@p7,refno=@p8,remarks=@p9,sordno=@p10,projcode=@p11 "
+            mQuery = mQuery & "where brancode=@p12 and vochtype=@p13 and vochno=@p14"
+        End If
+        mProjCode = IIf(projdesc.SelectedIndex >= 0, projdesc.SelectedValue, DBNull.Value)
+        mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, invctype.Text, staxinvno.Text, Val(staxinvno.Text), srbinvno.Text, Val(srbinvno.Text), Format(vochdate.Value, sDtQuery),
+                               corrcode.Text, prtyname.Text, refno.Text, remarks.Text, sordno.Text, mProjCode, sBranCode, vochtype.Text, vochno.Text)
+
+        If Len(Trim(mErrMessage)) <= 0 Then
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, "Delete from ictran where brancode=@p0 and vochtype=@p1 and vochno=@p2", sBranCode, vochtype.Text, vochno.Text)
+        End If
+        If Len(Trim(mErrMessage)) <= 0 Then
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, "Delete from gltran where brancode=@p0 and vochtype=@p1 and vochno=@p2", sBranCode, vochtype.Text, vochno.Text)
+        End If
+        ' One line a grid row, numbered from 1, from the cells in SetupGridView's order.
+        For i = 0 To DataGridView1.Rows.Count - 1
+            If Len(Trim(mErrMessage)) > 0 Then Exit For
+            With DataGridView1.Rows(i)
+                mQuery = "Insert into ictran (brancode,vochtype,vochno,tranno,locacode,itemcode,remarks,qty,rate,amount,discpct,discamnt,staxpct,staxamnt,netamnt) "
+                mQuery = mQuery & "values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14)"
+                mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, sBranCode, vochtype.Text, vochno.Text, i + 1, Val(.Cells(1).Value), CStr(.Cells(3).Value) & "", CStr(.Cells(5).Value) & "",
+                                       Val(.Cells(7).Value), Val(.Cells(8).Value), Val(.Cells(9).Value), Val(.Cells(10).Value), Val(.Cells(11).Value), Val(.Cells(12).Value), Val(.Cells(13).Value), Val(.Cells(14).Value))
+            End With
+        Next
+        ' The customer is debited with the net amount.
+        If Len(Trim(mErrMessage)) <= 0 Then
+            mQuery = "Insert into gltran (brancode,vochtype,vochno,vochdate,acctcode,drcrtype,drcrsign,amount,projcode) values (@p0,@p1,@p2,@p3,@p4,'D',1,@p5,@p6)"
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, mQuery, sBranCode, vochtype.Text, vochno.Text, Format(vochdate.Value, sDtQuery), corrcode.Text, Val(tnetamnt.Text), mProjCode)
+        End If
+        ' The sales order is marked with the invoice's number; Cancel clears it.
+        If Len(Trim(mErrMessage)) <= 0 And Len(Trim(sordno.Text)) > 0 Then
+            mErrMessage = exec_sql(dsnCompType, dsnCompStr, "Update glmast set sinvno=@p0 where brancode=@p1 and vochtype='SOR' and vochno=@p2", vochno.Text, sBranCode, sordno.Text)
+        End If
+
+        ' On failure the form stays in its mode, with what was typed.
+        If Len(Trim(mErrMessage)) > 0 Then
+            misErrors = misErrors + 1
+            txtMessage.Text = mErrMessage
+            MsgBox("Saving Failed ...... " & Trim(mErrMessage))
+            Exit Sub
+        End If
+        MsgBox("Document Saved Successfully!")
+        AddMode = vbEmpty
+        InitReco()
+    End Sub
 
 End Class

@@ -155,4 +155,40 @@ Partial Public Class OEUpdtSLS
         On Error GoTo 0
     End Sub
 
+    ''' <summary>
+    ''' F2 on a Material Center or ItemCode cell opens its lookup, as corrcode_KeyDown does for
+    ''' the customer; other keys keep the grid's own handling.
+    ''' </summary>
+    Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
+        If AddMode >= 1 And e.KeyCode = Keys.F2 And Not DataGridView1.CurrentCell Is Nothing Then
+            If DataGridView1.CurrentCell.ColumnIndex = 1 Or DataGridView1.CurrentCell.ColumnIndex = 3 Then
+                e.Handled = True
+                GridHelp(DataGridView1.CurrentCell.ColumnIndex, DataGridView1.CurrentCell.RowIndex)
+            End If
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' The > button beside a code cell opens the same lookup as F2 on that cell.
+    ''' </summary>
+    Private Sub DataGridView1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
+        If AddMode >= 1 And (e.ColumnIndex = 2 Or e.ColumnIndex = 4) And e.RowIndex >= 0 Then
+            DataGridView1.CurrentCell = DataGridView1(e.ColumnIndex - 1, e.RowIndex)
+            GridHelp(e.ColumnIndex - 1, e.RowIndex)
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' A code picked in the lookup goes into the cell and is checked and filled as a typed one
+    ''' is; Esc leaves the cell as it was.
+    ''' </summary>
+    Private Sub GridHelp(ByVal mCol As Integer, ByVal mRow As Integer)
+        Dim mField As String = IIf(mCol = 1, "locacode", "itemcode")
+        Dim S As String = HelpShow(mField, Me.Name, "", mField, "")
+        If Len(Trim(S)) Then
+            DataGridView1(mCol, mRow).Value = S
+            DataGridView1_CellEndEdit(DataGridView1, New DataGridViewCellEventArgs(mCol, mRow))
+        End If
+    End Sub
+
 End Class

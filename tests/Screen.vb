@@ -110,6 +110,6 @@ Public Module Screen
 
     ''' <summary>Raises a control's own event handler, as a key or a change of focus would.</summary>
     Public Sub Raise(ByVal ctl As Control, ByVal method As String, ByVal args As EventArgs)
-        GetType(Control).GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, New Object() {args})
+        ctl.GetType().GetMethod(method, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(ctl, New Object() {args})
     End Sub
 End Module

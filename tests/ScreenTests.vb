@@ -263,4 +263,76 @@ Public Class ScreenTests
                            End Sub)
         Assert.True(screen.IsDisposed)
     End Sub
+
+    <Fact>
+    Public Sub SavesANewInvoiceThenTheEditedOne()
+        Answers.Enqueue("OK")
+        RunScreen("SOR26110005", Sub(f)
+                                     f.vochdate.Value = New Date(2026, 12, 20)
+                                     f.BAdd.PerformClick()
+                                     TypeCell(f, 1, 3, "IT2")
+                                     TypeCell(f, 1, 7, "2")
+                                     TypeCell(f, 1, 8, "50")
+                                     f.cmdSav.PerformClick()
+                                     Assert.Equal("Document Saved Successfully!", Seen.Single())
+                                     Assert.Equal("26120003", f.vochno.Text)
+                                     Assert.Equal({"Alpha Party", "Project Two", "600", "0"}, {f.prtyname.Text, f.projdesc.Text, f.tnetamnt.Text, f.custadv.Text})
+                                     Assert.Equal("1|IT2|Gadget|2.0000", Line(f, 1, 1, 3, 5, 7))
+                                     Assert.True(f.cmdEdt.Enabled And f.corrcode.ReadOnly)
+                                     Dim mast As DataRow = Rows("select * from glmast where vochno='26120003'").Rows(0)
+                                     Assert.Equal("2026-12-20|C001|PO-9|order nine|26110005|COMMERCIAL|2", String.Join("|", Format(mast("vochdate"), "yyyy-MM-dd"), mast("corrcode"), mast("refno"), mast("remarks"), mast("sordno"), mast("invctype"), mast("projcode")))
+                                     Assert.Equal("26120003", Rows("select sinvno from glmast where vochtype='SOR'").Rows(0)(0))
+                                     Assert.Equal("D|1|600.00|2", String.Join("|", Rows("select drcrtype,drcrsign,amount,projcode from gltran where vochno='26120003'").Rows(0).ItemArray))
+
+                                     f.cmdEdt.PerformClick()
+                                     f.DataGridView1.CurrentCell = f.DataGridView1(3, 0)
+                                     f.BDel.PerformClick()
+                                     Answers.Enqueue("OK")
+                                     f.cmdSav.PerformClick()
+                                     Assert.Equal("26120003", f.vochno.Text)
+                              End Sub)
+        Assert.Equal("1|IT2|Gadget|2.0000|100.00", String.Join("|", Rows("select tranno,itemcode,remarks,qty,netamnt from ictran where vochno='26120003'").Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r.ItemArray))))
+        Assert.Equal("100.00", String.Join("|", Rows("select amount from gltran where vochno='26120003'").Rows.Cast(Of DataRow)().Select(Function(r) r(0))))
+        Assert.Equal(1, Rows("select * from glmast where vochtype='SLS' and vochno like '2612000_' and vochno>'26120002'").Rows.Count)
+    End Sub
+
+    <Fact>
+    Public Sub RefusesABlankCustomerAndStaysOnAFailedSave()
+        Answers.Enqueue("OK")
+        Answers.Enqueue("OK")
+        RunScreen(Nothing, Sub(f)
+                               f.cmdNew.PerformClick()
+                               f.cmdSav.PerformClick()
+                               Assert.Equal("Invalid Customer Id, please enter a valid one!", Seen.Single())
+                               f.corrcode.Text = "C001"
+                               Sql("rename table gltran to gltran_off")
+                               Try
+                                   f.cmdSav.PerformClick()
+                               Finally
+                                   Sql("rename table gltran_off to gltran")
+                               End Try
+                               Assert.StartsWith("Saving Failed ......", CStr(Seen.Last()))
+                               Assert.True(f.cmdSav.Enabled And Not f.corrcode.ReadOnly)
+                           End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub F2AndTheButtonOpenTheLookupOfACodeCell()
+        Answers.Enqueue("IT2")
+        Answers.Enqueue("")
+        Answers.Enqueue("2")
+        RunScreen(Nothing, Sub(f)
+                               f.cmdNew.PerformClick()
+                               f.BAdd.PerformClick()
+                               f.DataGridView1.CurrentCell = f.DataGridView1(3, 0)
+                               Raise(f.DataGridView1, "OnKeyDown", New KeyEventArgs(Keys.F2))
+                               Assert.Equal("IT2|Gadget|6.0000", Line(f, 0, 3, 5, 6))
+                               f.DataGridView1.CurrentCell = f.DataGridView1(1, 0)
+                               Raise(f.DataGridView1, "OnKeyDown", New KeyEventArgs(Keys.F2))
+                               Assert.Equal("1", Line(f, 0, 1))
+                               Raise(f.DataGridView1, "OnCellContentClick", New DataGridViewCellEventArgs(2, 0))
+                               Assert.Equal("2", Line(f, 0, 1))
+                               Assert.Equal({"Help : itemcode", "Help : locacode", "Help : locacode"}, Seen)
+                           End Sub)
+    End Sub
 End Class
