@@ -20,8 +20,8 @@ Public Class RuleTests
                                Assert.Equal("26120003", ChckGLVno(New Date(2026, 12, 5), "SLS"))
                                Assert.Equal("27010001", ChckGLVno(New Date(2027, 1, 5), "SLS"))
                                Assert.Equal({"Alpha Traders", "Beta Stores", "Other Branch"}, GetLevels().Rows.Cast(Of DataRow)().Select(Function(r) r("acctdesc")))
-                               Assert.Equal(5, GetCtrlAccounts("").Rows.Count)
-                               Assert.Equal(0, GetCtrlAccounts("X0").Rows.Count)
+                               Assert.Equal(4, GetCtrlAccounts("").Rows.Count)
+                               Assert.Equal("Gone", GetCtrlAccounts("D0").Rows.Cast(Of DataRow)().Single()("acctdesc"))
                                Assert.Equal("ASSET|SALES", GetAcctType().Rows(0)(0) & "|" & GetAcctGroup().Rows(0)(0))
                            End Sub)
     End Sub
