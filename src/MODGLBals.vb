@@ -100,7 +100,8 @@ Module MODGLBals
     ''' <summary>
     ''' A modal lookup list of codes and their descriptions for the field: this branch's vouchers of
     ''' type mValue, accounts or material centres, or the items. Enter or a double-click returns
-    ''' the chosen row's mRetField, Esc returns "".
+    ''' the chosen row's mRetField, Esc returns "". The callers' form name and condition are taken
+    ''' as they hand them; these lists need neither.
     ''' </summary>
     Public Function HelpShow(ByVal mField As String, ByVal mFormName As String, ByVal mValue As String, ByVal mRetField As String, ByVal mCond As String) As String
         Dim dt As DataTable

@@ -167,6 +167,7 @@ Partial Public Class OEUpdtSLS
     End Sub
     Private Sub invctype_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles invctype.SelectedIndexChanged
     End Sub
+    ' Mono raises no TextChanged when a drop-down list's selection changes, so both events are joined.
     Private Sub invctype_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles invctype.TextChanged, invctype.SelectedIndexChanged
         If AddMode >= 1 Then
             If invctype.Text = "SALESTAX" And Val(staxinvno.Text) <= 0 Then
@@ -224,6 +225,7 @@ Partial Public Class OEUpdtSLS
     Private Sub CheckBox3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBox3.CheckedChanged
         Find_Now()
     End Sub
+    ' Mono raises no TextChanged when a drop-down list's selection changes, so both events are joined.
     Private Sub detail_summary_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles detail_summary.TextChanged, detail_summary.SelectedIndexChanged
         Find_Now()
     End Sub
