@@ -310,6 +310,8 @@ Partial Public Class OEUpdtSLS
     Private Sub cmdSav_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdSav.Click
         TabControl1.SelectedTab = TabPage1
         Dim mProjCode As Object
+        ' A toolbar click does not end the grid's edit; the cell being edited is taken first.
+        DataGridView1.EndEdit()
 
         ' Only a new or edited document is saved, and only with a customer.
         If AddMode < vbNull Then Exit Sub

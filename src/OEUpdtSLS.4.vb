@@ -319,8 +319,9 @@ Partial Public Class OEUpdtSLS
             ' gets 4. This holds because AllowUserToAddRows is False, so no placeholder row is
             ' counted.
             .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
-            ' Column 1 is Material Center; new rows start with 1 there.
-            .Rows(.Rows.Count - 1).Cells(1).Value = 1
+            ' Column 1 is Material Center; new rows start with 1 there, as text, since Mono parses
+            ' what is typed into a cell as the type of the value it holds.
+            .Rows(.Rows.Count - 1).Cells(1).Value = "1"
         End With
         On Error GoTo 0
         DataGridView1.Focus()
@@ -571,6 +572,9 @@ Partial Public Class OEUpdtSLS
     Private Sub PopulateDataGridView()
         Dim mType As String = vochtype.Text
         Dim mNo As String = vochno.Text
+        ' A cell left in edit mode (a toolbar click does not end it) makes Columns.Clear throw
+        ' under Mono; its edit is dropped, since the lines are read again.
+        DataGridView1.CancelEdit()
         SetupGridView()
         If CurRec <= 0 And AddMode = vbNull And Len(Trim(sordno.Text)) > 0 Then
             mType = "SOR"
@@ -580,7 +584,7 @@ Partial Public Class OEUpdtSLS
         mQuery &= "from ictran a left join icitems b on b.itemcode=a.itemcode "
         mQuery &= "where a.brancode=@p0 and a.vochtype=@p1 and a.vochno=@p2 order by a.tranno"
         For Each r As DataRow In getdata(dsnCompType, dsnCompStr, mQuery, sBranCode, mType, mNo).Rows
-            DataGridView1.Rows.Add(New Object() {DataGridView1.Rows.Count + 1, r("locacode"), Nothing, r("itemcode"), Nothing, r("remarks"), r("packsize"), r("qty"), r("rate"), r("amount"), r("discpct"), r("discamnt"), r("staxpct"), r("staxamnt"), r("netamnt")})
+            DataGridView1.Rows.Add(New Object() {DataGridView1.Rows.Count + 1, r("locacode") & "", Nothing, r("itemcode"), Nothing, r("remarks"), r("packsize"), r("qty"), r("rate"), r("amount"), r("discpct"), r("discamnt"), r("staxpct"), r("staxamnt"), r("netamnt")})
         Next
     End Sub
 End Class

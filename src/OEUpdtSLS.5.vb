@@ -19,6 +19,8 @@ Partial Public Class OEUpdtSLS
                         ' number, so it is compared as text.
                         If DataGridView1.CurrentRow.Cells(1).Value & "" = "?" Then
                             DataGridView1(1, .CurrentCell.RowIndex).Value = HelpShow("locacode", Me.Name, "", "locacode", "")
+                            ' Esc in the lookup puts back what the cell held before the "?".
+                            If DataGridView1(1, .CurrentCell.RowIndex).Value = "" Then DataGridView1(1, .CurrentCell.RowIndex).Value = mCellWas
                         End If
                         mQuery = "Select * from icloca "
                         mQuery += "where (iscancel is null or iscancel<=0) "
@@ -118,6 +120,13 @@ Partial Public Class OEUpdtSLS
             End If
             RefrTotal()
         End If
+    End Sub
+
+    ''' <summary>
+    ''' Keeps what a cell holds before it is edited, for an Esc in the lookup that "?" opens.
+    ''' </summary>
+    Private Sub DataGridView1_CellBeginEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellCancelEventArgs) Handles DataGridView1.CellBeginEdit
+        mCellWas = DataGridView1(e.ColumnIndex, e.RowIndex).Value
     End Sub
 
     ''' <summary>

@@ -74,6 +74,10 @@ Partial Public Class OEUpdtSLS
     ''' Until assigned, this holds the default Date, midnight of 1 January year 1.
     ''' </summary>
     Private mCurrDate As Date
+    ''' <summary>
+    ''' What the cell being edited held before the edit.
+    ''' </summary>
+    Private mCellWas As Object
 
     ''' <summary>
     ''' These flags start False until explicitly set.

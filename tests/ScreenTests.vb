@@ -116,6 +116,8 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub ComputesTheLinesAndTheirTotals()
+        Answers.Enqueue("")
+        Answers.Enqueue("2")
         Answers.Enqueue("IT2")
         RunScreen(Nothing, Sub(f)
                                f.cmdNew.PerformClick()
@@ -123,6 +125,10 @@ Public Class ScreenTests
                                f.BAdd.PerformClick()
                                Assert.Equal("1|1", Line(f, 0, 0, 1))
                                Assert.Equal("2|1", Line(f, 1, 0, 1))
+                               TypeCell(f, 0, 1, "?")
+                               Assert.Equal("1", Line(f, 0, 1))
+                               TypeCell(f, 0, 1, "?")
+                               Assert.Equal("2", Line(f, 0, 1))
                                TypeCell(f, 0, 3, "IT1")
                                Assert.Equal("Widget|12.0000", Line(f, 0, 5, 6))
                                TypeCell(f, 0, 7, "3")
@@ -132,7 +138,7 @@ Public Class ScreenTests
                                ' 1234.50 less 123 (10%, in whole units), then 17% tax on 1111.50.
                                Assert.Equal("1234.5|123|188.96|1300.46", Line(f, 0, 9, 11, 13, 14))
                                TypeCell(f, 1, 3, "?")
-                               Assert.Equal("Help : itemcode", Seen.Single())
+                               Assert.Equal({"Help : locacode", "Help : locacode", "Help : itemcode"}, Seen)
                                Assert.Equal("IT2|Gadget|6.0000", Line(f, 1, 3, 5, 6))
                                TypeCell(f, 1, 7, "2")
                                TypeCell(f, 1, 8, "50")
@@ -160,7 +166,8 @@ Public Class ScreenTests
                                Dim letter As New KeyPressEventArgs("a"c)
                                Raise(f.DataGridView1.EditingControl, "OnKeyPress", letter)
                                Assert.False(letter.Handled)
-                               f.DataGridView1.CancelEdit()
+                               f.cmdRev.PerformClick()
+                               Assert.Equal(0, f.DataGridView1.Rows.Count)
                            End Sub)
     End Sub
 
@@ -271,8 +278,10 @@ Public Class ScreenTests
                                      f.vochdate.Value = New Date(2026, 12, 20)
                                      f.BAdd.PerformClick()
                                      TypeCell(f, 1, 3, "IT2")
-                                     TypeCell(f, 1, 7, "2")
                                      TypeCell(f, 1, 8, "50")
+                                     f.DataGridView1.CurrentCell = f.DataGridView1(7, 1)
+                                     f.DataGridView1.BeginEdit(True)
+                                     f.DataGridView1.EditingControl.Text = "2"
                                      f.cmdSav.PerformClick()
                                      Assert.Equal("Document Saved Successfully!", Seen.Single())
                                      Assert.Equal("26120003", f.vochno.Text)
