@@ -15,9 +15,8 @@ Partial Public Class OEUpdtSLS
                 With DataGridView1
                     If e.ColumnIndex = 1 Then
                         ' Entering "?" opens the lookup and writes the picked code back into the
-                        ' cell, so the query below checks the picked code. The cell may hold a
-                        ' number, so it is compared as text.
-                        If DataGridView1.CurrentRow.Cells(1).Value & "" = "?" Then
+                        ' cell, so the query below checks the picked code.
+                        If DataGridView1.CurrentRow.Cells(1).Value = "?" Then
                             DataGridView1(1, .CurrentCell.RowIndex).Value = HelpShow("locacode", Me.Name, "", "locacode", "")
                             ' Esc in the lookup puts back what the cell held before the "?".
                             If DataGridView1(1, .CurrentCell.RowIndex).Value = "" Then DataGridView1(1, .CurrentCell.RowIndex).Value = mCellWas
