@@ -29,10 +29,10 @@ Partial Public Class OEUpdtSLS
         mPrepStmt = mPrepStmt & ("left join icitems d on d.itemcode=b.itemcode) ")
         mPrepStmt = mPrepStmt & ("left join glaccts e on e.brancode=a.brancode and e.acctcode=a.cartcode) ")
         mPrepStmt = mPrepStmt & ("where isnull(a.iscancel,0)<=0 and isnull(b.iscancel,0)<=0 ")
-        mPrepStmt = mPrepStmt & ("and a.brancode=") & sBranCode & (" and a.vochtype='") & vochtype.Text & ("' ")
-        mPrepStmt = mPrepStmt & ("and a.vochno='") & vochno.Text & ("' ")
+        mPrepStmt = mPrepStmt & ("and a.brancode=@p0 and a.vochtype=@p1 ")
+        mPrepStmt = mPrepStmt & ("and a.vochno=@p2 ")
         dtStat = New DataTable("RptTable")
-        dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt)
+        dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt, sBranCode, vochtype.Text, vochno.Text)
         If dtStat.Rows.Count <= 0 Then
             Me.Cursor = Cursors.Default
             MsgBox("Data not exist for selected criteria")
@@ -76,9 +76,9 @@ Partial Public Class OEUpdtSLS
             mPrepStmt = mPrepStmt & "left join icitems d on d.itemcode=b.itemcode) "
             mPrepStmt = mPrepStmt & "left join glaccts e on e.brancode=a.brancode and e.acctcode=a.cartcode) "
             mPrepStmt = mPrepStmt & "where isnull(a.iscancel,0)<=0 and isnull(b.iscancel,0)<=0 "
-            mPrepStmt = mPrepStmt & "and a.brancode=" & sBranCode & " and a.vochtype='" & vochtype.Text & "' "
-            mPrepStmt = mPrepStmt & "and a.vochno='" & vochno.Text & "' "
-            dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt)
+            mPrepStmt = mPrepStmt & "and a.brancode=@p0 and a.vochtype=@p1 "
+            mPrepStmt = mPrepStmt & "and a.vochno=@p2 "
+            dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt, sBranCode, vochtype.Text, vochno.Text)
             If dtStat.Rows.Count <= 0 Then
                 Me.Cursor = Cursors.Default
                 MsgBox("Data not exist for selected criteria")
@@ -112,9 +112,9 @@ Partial Public Class OEUpdtSLS
             mPrepStmt = mPrepStmt & "left join icitems d on d.itemcode=b.itemcode) "
             mPrepStmt = mPrepStmt & "left join glaccts e on e.brancode=a.brancode and e.acctcode=a.cartcode) "
             mPrepStmt = mPrepStmt & "where isnull(a.iscancel,0)<=0 and isnull(b.iscancel,0)<=0 "
-            mPrepStmt = mPrepStmt & "and a.brancode=" & sBranCode & " and a.vochtype='" & vochtype.Text & "' "
-            mPrepStmt = mPrepStmt & "and a.vochno='" & vochno.Text & "' "
-            dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt)
+            mPrepStmt = mPrepStmt & "and a.brancode=@p0 and a.vochtype=@p1 "
+            mPrepStmt = mPrepStmt & "and a.vochno=@p2 "
+            dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt, sBranCode, vochtype.Text, vochno.Text)
             If dtStat.Rows.Count <= 0 Then
                 Me.Cursor = Cursors.Default
                 MsgBox("Data not exist for selected criteria")
@@ -175,8 +175,8 @@ Partial Public Class OEUpdtSLS
                 Dim dtInvoiceNo As DataTable
                 mQuery = ("select max(isnull(staxinvnumber,0)) as maxinvno ")
                 mQuery += ("from glmast ")
-                mQuery += "where (iscancel is null or iscancel<=0) and  brancode=" & sBranCode & (" and vochtype='") & vochtype.Text & ("' and staxinvno is not null ")
-                dtInvoiceNo = getdata(dsnCompType, dsnCompStr, mQuery)
+                mQuery += "where (iscancel is null or iscancel<=0) and  brancode=@p0 and vochtype=@p1 and staxinvno is not null "
+                dtInvoiceNo = getdata(dsnCompType, dsnCompStr, mQuery, sBranCode, vochtype.Text)
                 If dtInvoiceNo.Rows.Count >= 1 Then
                     If (IsDBNull(dtInvoiceNo.Rows(0).Item("maxinvno"))) Then
                         tmaxi = 0
@@ -194,8 +194,8 @@ Partial Public Class OEUpdtSLS
                 Dim dtInvoiceNo As DataTable
                 mQuery = ("select max(isnull(srbinvnumber,0)) as maxinvno ")
                 mQuery += ("from glmast ")
-                mQuery += "where (iscancel is null or iscancel<=0) and brancode=" & sBranCode & (" and vochtype='") & vochtype.Text & ("' and srbinvno is not null ")
-                dtInvoiceNo = getdata(dsnCompType, dsnCompStr, mQuery)
+                mQuery += "where (iscancel is null or iscancel<=0) and brancode=@p0 and vochtype=@p1 and srbinvno is not null "
+                dtInvoiceNo = getdata(dsnCompType, dsnCompStr, mQuery, sBranCode, vochtype.Text)
                 If dtInvoiceNo.Rows.Count >= 1 Then
                     If (IsDBNull(dtInvoiceNo.Rows(0).Item("maxinvno"))) Then
                         tmaxi = 0

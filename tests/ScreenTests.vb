@@ -238,22 +238,25 @@ Public Class ScreenTests
 
     <Fact>
     Public Sub PreviewsTheFivePrints()
-        Sql("update glmast set invctype='SRB',srbinvno='7',srbinvnumber=7 where vochno='26120001'")
-        RunScreen("26120002", Sub(f)
+        ' Invoice numbers holding a quote, as 2612'0001 and 2612'0002, print as any other.
+        Sql("update glmast set invctype='SRB',srbinvno='7',srbinvnumber=7 where vochno='26120001'",
+            "update glmast set vochno=replace(vochno,'26120','2612''0') where vochtype='SLS'", "update ictran set vochno=replace(vochno,'26120','2612''0') where vochtype='SLS'",
+            "update gltran set vochno=replace(vochno,'26120','2612''0') where vochtype='SLS'")
+        RunScreen("2612'0002", Sub(f)
                                   f.cmdPrvw1.PerformClick()
                                   f.cmdPrvw2.PerformClick()
                                   f.cmdPrvw3.PerformClick()
                                   f.PrvwStax.PerformClick()
                                   f.cmdPrev.PerformClick()
                                   f.PrvwSRB.PerformClick()
-                                  Sql("delete from glmast where vochno='26120001'")
+                                  Sql("delete from glmast where vochno='2612''0001'")
                                   f.cmdPrvw1.PerformClick()
                               End Sub)
         Dim reports = Seen.OfType(Of ReportClass)().ToArray()
         Assert.Equal({"OEPrntSLSAA", "OEPrntSLSSurv", "OEPrntSLSLH", "OEPrntSTX", "OEPrntSRB"}, reports.Select(Function(r) r.GetType().Name))
         For Each r In reports.Take(3)
             Assert.Equal({"Test Company", "1", "1500"}, r.ParameterValues.Values.Select(Function(v) CStr(v)))
-            Assert.Equal("26120002|Gadget|Beta Stores", String.Join("|", From c In {"vochno", "itemdesc", "PrtyName"} Select DirectCast(r.DataSource, DataTable).Rows(0)(c)))
+            Assert.Equal("2612'0002|Gadget|Beta Stores", String.Join("|", From c In {"vochno", "itemdesc", "PrtyName"} Select DirectCast(r.DataSource, DataTable).Rows(0)(c)))
         Next
         Assert.Equal({"Test Company", "Sales Tax Invoice"}, reports(3).ParameterValues.Values)
         Assert.Equal("1", DirectCast(reports(3).DataSource, DataTable).Rows(0)("staxinvno"))
