@@ -100,15 +100,15 @@ Partial Public Class OEUpdtSLS
             If dtable.Rows.Count >= 1 Then
                 corrdesc.Text = IIf(IsDBNull(dtable.Rows(0).Item("acctdesc")) = True, "", dtable.Rows(0).Item("acctdesc"))
                 prtyname.Text = Trim(corrdesc.Text)
+            ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= 1 Then
+                MsgBox("Invalid Code, Please re-enter correct one!")
+                corrcode.Focus()
             End If
             ' Totals are refreshed for any non-blank code in edit mode, whether or not the account
             ' was found.
             If AddMode >= 1 Then
                 RefrTotal()
             End If
-        ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= 1 Then
-            MsgBox("Invalid Code, Please re-enter correct one!")
-            corrcode.Focus()
         End If
     End Sub
 

@@ -104,8 +104,10 @@ Public Class ScreenTests
                                Raise(f.corrcode, "OnLostFocus", EventArgs.Empty)
                                Assert.Equal({"C001", "Alpha Traders"}, {f.corrcode.Text, f.corrdesc.Text})
                                f.corrcode.Text = "NONE"
-                               Raise(f.corrcode, "OnLostFocus", EventArgs.Empty)
+                               f.refno.Focus()
                                Assert.Equal("", f.corrdesc.Text)
+                               Assert.Equal({"Help : acctcode", "Invalid Code, Please re-enter correct one!"}, Seen)
+                               Assert.True(f.corrcode.Focused)
                            End Sub)
         ' C002: opening -500, this invoice 140.40, a receipt of 1000; the invoice itself is left out.
         RunScreen("26120002", Sub(f)
