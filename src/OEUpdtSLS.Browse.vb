@@ -343,9 +343,9 @@ Partial Public Class OEUpdtSLS
     ''' column order set at the end.
     ''' </summary>
     Private Sub SetupGridView()
-        Dim C0 As New DataGridViewTextBoxColumn                         'SlNo
-        Dim C2 As New DataGridViewTextBoxColumn
-        With C0
+        Dim ColSlNo As New DataGridViewTextBoxColumn
+        Dim ColLocaCode As New DataGridViewTextBoxColumn
+        With ColSlNo
             .HeaderText = "#."
             .Width = 35
             ' Double matches the numeric serial number BAdd puts in this column.
@@ -356,7 +356,7 @@ Partial Public Class OEUpdtSLS
             .SortMode = DataGridViewColumnSortMode.NotSortable
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleCenter
         End With
-        With C2
+        With ColLocaCode
             .HeaderText = "Material Center"
             .ValueType = GetType(String)
             .Width = 75
@@ -366,8 +366,8 @@ Partial Public Class OEUpdtSLS
             .SortMode = DataGridViewColumnSortMode.NotSortable
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End With
-        Dim C1find_1 As New DataGridViewButtonColumn
-        With C1find_1
+        Dim ColLocaFind As New DataGridViewButtonColumn
+        With ColLocaFind
             .HeaderText = ">"
             .Text = ">"
             .Width = 20
@@ -378,8 +378,8 @@ Partial Public Class OEUpdtSLS
             .SortMode = DataGridViewColumnSortMode.NotSortable
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End With
-        Dim C7 As New DataGridViewTextBoxColumn                             'ItemCode
-        With C7
+        Dim ColItemCode As New DataGridViewTextBoxColumn
+        With ColItemCode
             .HeaderText = "ItemCode"
             .ValueType = GetType(String)
             .Width = 75
@@ -389,8 +389,8 @@ Partial Public Class OEUpdtSLS
             .SortMode = DataGridViewColumnSortMode.NotSortable
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End With
-        Dim C1find_4 As New DataGridViewButtonColumn
-        With C1find_4
+        Dim ColItemFind As New DataGridViewButtonColumn
+        With ColItemFind
             .HeaderText = ">"
             .Text = ">"
             .Width = 20
@@ -402,8 +402,8 @@ Partial Public Class OEUpdtSLS
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End With
 
-        Dim C8 As New DataGridViewTextBoxColumn                         'Description
-        With C8
+        Dim ColDescription As New DataGridViewTextBoxColumn
+        With ColDescription
             .HeaderText = "Description"
             .ValueType = GetType(String)
             .Width = 125
@@ -414,8 +414,8 @@ Partial Public Class OEUpdtSLS
             .DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleLeft
         End With
         ' Pack Size is read-only and shown without decimals, so 1234.4 displays as "1,234".
-        Dim C9 As New DataGridViewNumericTextBoxColumn
-        With C9
+        Dim ColPackSize As New DataGridViewNumericTextBoxColumn
+        With ColPackSize
             .HeaderText = "Pack Size"
             .AllowDecimal = True
             .Width = 50
@@ -427,8 +427,8 @@ Partial Public Class OEUpdtSLS
             .MaxInputLength = 15
             .DefaultCellStyle.Format = "#,##0"
         End With
-        Dim C10 As New DataGridViewNumericTextBoxColumn                 'Quantity
-        With C10
+        Dim ColQty As New DataGridViewNumericTextBoxColumn
+        With ColQty
             .HeaderText = "Quantity"
             .AllowDecimal = True
             .Width = 75
@@ -442,8 +442,8 @@ Partial Public Class OEUpdtSLS
             ' example 1234.5 shows as "1,234.5000" here and as "1,234.50" under Amount.
             .DefaultCellStyle.Format = "#,##0.0000"
         End With
-        Dim C12 As New DataGridViewNumericTextBoxColumn                 'Rate
-        With C12
+        Dim ColRate As New DataGridViewNumericTextBoxColumn
+        With ColRate
             .HeaderText = "@Rate"
             .AllowDecimal = True
             .Width = 75
@@ -455,8 +455,8 @@ Partial Public Class OEUpdtSLS
             .MaxInputLength = 15
             .DefaultCellStyle.Format = "#,##0.0000"
         End With
-        Dim C14 As New DataGridViewNumericTextBoxColumn                  'Amount
-        With C14
+        Dim ColAmount As New DataGridViewNumericTextBoxColumn
+        With ColAmount
             .HeaderText = "Amount"
             .AllowDecimal = True
             .Width = 75
@@ -468,8 +468,8 @@ Partial Public Class OEUpdtSLS
             .MaxInputLength = 15
             .DefaultCellStyle.Format = "#,##0.00"
         End With
-        Dim C3 As New DataGridViewNumericTextBoxColumn              'Discount Percent
-        With C3
+        Dim ColDiscPct As New DataGridViewNumericTextBoxColumn
+        With ColDiscPct
             .HeaderText = "Disc%"
             .AllowDecimal = True
             .Width = 75
@@ -481,8 +481,8 @@ Partial Public Class OEUpdtSLS
             .MaxInputLength = 15
             .DefaultCellStyle.Format = "#,##0.0000"
         End With
-        Dim C4 As New DataGridViewNumericTextBoxColumn              'Discount amount
-        With C4
+        Dim ColDiscAmnt As New DataGridViewNumericTextBoxColumn
+        With ColDiscAmnt
             .HeaderText = "Discount"
             .AllowDecimal = True
             .Width = 75
@@ -494,8 +494,8 @@ Partial Public Class OEUpdtSLS
             .MaxInputLength = 15
             .DefaultCellStyle.Format = "#,##0.00"
         End With
-        Dim C5 As New DataGridViewNumericTextBoxColumn              'Stax%
-        With C5
+        Dim ColStaxPct As New DataGridViewNumericTextBoxColumn
+        With ColStaxPct
             .HeaderText = "Stax%"
             .AllowDecimal = True
             .Width = 75
@@ -507,8 +507,8 @@ Partial Public Class OEUpdtSLS
             .MaxInputLength = 15
             .DefaultCellStyle.Format = "#,##0.0000"
         End With
-        Dim C6 As New DataGridViewNumericTextBoxColumn
-        With C6
+        Dim ColStaxAmnt As New DataGridViewNumericTextBoxColumn
+        With ColStaxAmnt
             .HeaderText = "SalesTax"
             .AllowDecimal = True
             .Width = 75
@@ -521,8 +521,8 @@ Partial Public Class OEUpdtSLS
             .DefaultCellStyle.Format = "#,##0.00"
         End With
 
-        Dim C16 As New DataGridViewNumericTextBoxColumn                 'NetAmount
-        With C16
+        Dim ColNetAmnt As New DataGridViewNumericTextBoxColumn
+        With ColNetAmnt
             .HeaderText = "NetAmount"
             .AllowDecimal = True
             .Width = 75
@@ -543,24 +543,23 @@ Partial Public Class OEUpdtSLS
             ' Clearing first lets this run again without duplicating columns. The add order fixes
             ' the cell indexes used elsewhere: 0 #, 1 Material Center, 2 button, 3 ItemCode, 4
             ' button, 5 Description, 6 Pack Size, 7 Quantity, 8 Rate, 9 Amount, 10 Disc%, 11
-            ' Discount, 12 Stax%, 13 SalesTax, 14 NetAmount. The variable names do not follow this
-            ' order.
+            ' Discount, 12 Stax%, 13 SalesTax, 14 NetAmount.
             .Columns.Clear()
-            .Columns.Add(C0)
-            .Columns.Add(C2)
-            .Columns.Add(C1find_1)
-            .Columns.Add(C7)
-            .Columns.Add(C1find_4)
-            .Columns.Add(C8)
-            .Columns.Add(C9)
-            .Columns.Add(C10)
-            .Columns.Add(C12)
-            .Columns.Add(C14)
-            .Columns.Add(C3)
-            .Columns.Add(C4)
-            .Columns.Add(C5)
-            .Columns.Add(C6)
-            .Columns.Add(C16)
+            .Columns.Add(ColSlNo)
+            .Columns.Add(ColLocaCode)
+            .Columns.Add(ColLocaFind)
+            .Columns.Add(ColItemCode)
+            .Columns.Add(ColItemFind)
+            .Columns.Add(ColDescription)
+            .Columns.Add(ColPackSize)
+            .Columns.Add(ColQty)
+            .Columns.Add(ColRate)
+            .Columns.Add(ColAmount)
+            .Columns.Add(ColDiscPct)
+            .Columns.Add(ColDiscAmnt)
+            .Columns.Add(ColStaxPct)
+            .Columns.Add(ColStaxAmnt)
+            .Columns.Add(ColNetAmnt)
             .Refresh()
         End With
     End Sub

@@ -7,7 +7,7 @@ Partial Public Class OEUpdtSLS
         TabControl1.SelectedTab = TabPage1
         Me.Cursor = Cursors.AppStarting
         Dim dtStat As DataTable
-        Dim RH As ShowCrystal
+        Dim frmPrvw As ShowCrystal
         Dim mPrepStmt As String = "select '" & sCompName & "' as distname,"
         Dim objRpt As Object
         mPrepStmt = mPrepStmt & "'" & sCompaddr & "' as distaddr,'" & sComptelno & "' as disttel,"
@@ -128,17 +128,17 @@ Partial Public Class OEUpdtSLS
             objRpt.SetParameterValue(1, "Sales Tax Invoice")
         End If
         Me.Cursor = Cursors.Default
-        RH = New ShowCrystal
-        With RH
+        frmPrvw = New ShowCrystal
+        With frmPrvw
             .CrystalReportViewer1.ReportSource = objRpt
             .ShowDialog()
         End With
     End Sub
-    Private Sub cmdPrnt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw2.Click
+    Private Sub cmdPrvw2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw2.Click
         RefrPrnt(2)
     End Sub
 
-    Private Sub cmdPrvw_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw1.Click
+    Private Sub cmdPrvw1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw1.Click
         RefrPrnt(1)
     End Sub
     Private Sub cmdPrvw3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdPrvw3.Click
