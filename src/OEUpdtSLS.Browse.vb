@@ -59,19 +59,19 @@ Partial Public Class OEUpdtSLS
     End Sub
 
     Private Sub cartamnt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             RefrTotal()
         End If
     End Sub
 
     Private Sub adjamnt_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             RefrTotal()
         End If
     End Sub
 
     Private Sub h_corrcode_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles h_corrcode.Click
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             corrcode.Text = HelpShow("acctcode", Me.Name, corrcode.Text, "acctcode", "")
             corrcode.Focus()
         End If
@@ -81,7 +81,7 @@ Partial Public Class OEUpdtSLS
     ''' F2 opens the same account lookup as the help button, and only in edit mode.
     ''' </summary>
     Private Sub corrcode_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles corrcode.KeyDown
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             If e.KeyCode = Keys.F2 Then
                 corrcode.Text = HelpShow("acctcode", Me.Name, corrcode.Text, "acctcode", "")
                 corrcode.Focus()
@@ -100,13 +100,13 @@ Partial Public Class OEUpdtSLS
             If dtable.Rows.Count >= 1 Then
                 corrdesc.Text = IIf(IsDBNull(dtable.Rows(0).Item("acctdesc")) = True, "", dtable.Rows(0).Item("acctdesc"))
                 prtyname.Text = Trim(corrdesc.Text)
-            ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= 1 Then
+            ElseIf Len(Trim(corrcode.Text)) <> 0 And AddMode >= VariantType.Null Then
                 MsgBox("Invalid Code, Please re-enter correct one!")
                 corrcode.Focus()
             End If
             ' Totals are refreshed for any non-blank code in edit mode, whether or not the account
             ' was found.
-            If AddMode >= 1 Then
+            If AddMode >= VariantType.Null Then
                 RefrTotal()
             End If
         End If
@@ -575,7 +575,7 @@ Partial Public Class OEUpdtSLS
         ' under Mono; its edit is dropped, since the lines are read again.
         DataGridView1.CancelEdit()
         SetupGridView()
-        If CurRec <= 0 And AddMode = vbNull And Len(Trim(sordno.Text)) > 0 Then
+        If CurRec <= vbEmpty And AddMode = vbNull And Len(Trim(sordno.Text)) > 0 Then
             mType = "SOR"
             mNo = sordno.Text
         End If

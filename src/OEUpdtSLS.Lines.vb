@@ -168,7 +168,7 @@ Partial Public Class OEUpdtSLS
     ''' the customer; other keys keep the grid's own handling.
     ''' </summary>
     Private Sub DataGridView1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles DataGridView1.KeyDown
-        If AddMode >= 1 And e.KeyCode = Keys.F2 And Not DataGridView1.CurrentCell Is Nothing Then
+        If AddMode >= VariantType.Null And e.KeyCode = Keys.F2 And Not DataGridView1.CurrentCell Is Nothing Then
             If DataGridView1.CurrentCell.ColumnIndex = 1 Or DataGridView1.CurrentCell.ColumnIndex = 3 Then
                 e.Handled = True
                 GridHelp(DataGridView1.CurrentCell.ColumnIndex, DataGridView1.CurrentCell.RowIndex)
@@ -180,7 +180,7 @@ Partial Public Class OEUpdtSLS
     ''' The > button beside a code cell opens the same lookup as F2 on that cell.
     ''' </summary>
     Private Sub DataGridView1_CellContentClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView1.CellContentClick
-        If AddMode >= 1 And (e.ColumnIndex = 2 Or e.ColumnIndex = 4) And e.RowIndex >= 0 Then
+        If AddMode >= VariantType.Null And (e.ColumnIndex = 2 Or e.ColumnIndex = 4) And e.RowIndex >= 0 Then
             DataGridView1.CurrentCell = DataGridView1(e.ColumnIndex - 1, e.RowIndex)
             GridHelp(e.ColumnIndex - 1, e.RowIndex)
         End If

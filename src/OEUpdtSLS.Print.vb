@@ -169,7 +169,7 @@ Partial Public Class OEUpdtSLS
     End Sub
     ' Mono raises no TextChanged when a drop-down list's selection changes, so both events are joined.
     Private Sub invctype_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles invctype.TextChanged, invctype.SelectedIndexChanged
-        If AddMode >= 1 Then
+        If AddMode >= VariantType.Null Then
             If invctype.Text = "SALESTAX" And Val(staxinvno.Text) <= 0 Then
                 Dim tmaxi As Double = 0
                 Dim dtInvoiceNo As DataTable

@@ -31,9 +31,9 @@ Partial Public Class OEUpdtSLS
             srbinvno.Text = ""
             staxinvno.Text = ""
 
-            ' A CurRec of zero or less means no saved record is shown. Fields are filled only in
+            ' A CurRec of vbEmpty means no saved record is shown. Fields are filled only in
             ' add mode, from a linked sales order if there is one.
-            If CurRec <= 0 Then
+            If CurRec <= vbEmpty Then
                 If AddMode = vbNull Then
                     vochno.Text = "**NEW**"
                     vochdate.Value = mCurrDate
@@ -174,7 +174,7 @@ Partial Public Class OEUpdtSLS
         staxinvno.ReadOnly = True
         ' This overrides the line above, so the invoice type can only change on a record that has
         ' not been saved yet.
-        invctype.Enabled = AddMode >= vbNull And CurRec <= 0
+        invctype.Enabled = AddMode >= vbNull And CurRec <= vbEmpty
 
         ButtRefr()
         If AddMode = vbEmpty Then
@@ -207,17 +207,17 @@ Partial Public Class OEUpdtSLS
         If AddMode = vbEmpty Then
             cmdNew.Enabled = AlowAdd
             ' Edit, delete and the three previews need a saved record that is not cancelled.
-            cmdEdt.Enabled = AlowEdt And CurRec > 0 And isCancel.Visible = False
-            cmdDel.Enabled = AlowDel And CurRec > 0 And isCancel.Visible = False
+            cmdEdt.Enabled = AlowEdt And CurRec > vbEmpty And isCancel.Visible = False
+            cmdDel.Enabled = AlowDel And CurRec > vbEmpty And isCancel.Visible = False
             cmdFind.Enabled = True
 
-            cmdPrvw1.Enabled = AlowPrnt And CurRec > 0 And isCancel.Visible = False
+            cmdPrvw1.Enabled = AlowPrnt And CurRec > vbEmpty And isCancel.Visible = False
             cmdPrvw2.Enabled = cmdPrvw1.Enabled
             cmdPrvw3.Enabled = cmdPrvw1.Enabled
             ' The SRB and sales tax previews also depend on the invoice type text, which must
             ' match exactly.
-            PrvwSRB.Enabled = AlowPrnt And CurRec >= 0 And isCancel.Visible = False And invctype.Text = "SRB"
-            PrvwStax.Enabled = AlowPrnt And CurRec >= 0 And isCancel.Visible = False And invctype.Text = "SALESTAX"
+            PrvwSRB.Enabled = AlowPrnt And CurRec >= vbEmpty And isCancel.Visible = False And invctype.Text = "SRB"
+            PrvwStax.Enabled = AlowPrnt And CurRec >= vbEmpty And isCancel.Visible = False And invctype.Text = "SALESTAX"
 
 
             cmdSav.Enabled = False
@@ -325,7 +325,7 @@ Partial Public Class OEUpdtSLS
         ' A new document takes the next number of its month, e.g. 26120001 then 26120002. An
         ' edited one keeps its number; its header is updated and its lines and ledger line are
         ' written again. Both statements take the same values in the same order.
-        If CurRec <= 0 Then
+        If CurRec <= vbEmpty Then
             vochno.Text = Format(vochdate.Value, "yyMM") & Format(GLGetNextDocNo(vochtype.Text, "glmast", Format(vochdate.Value, "yyMM")), "0000")
             mQuery = "Insert into glmast (invctype,staxinvno,staxinvnumber,srbinvno,srbinvnumber,vochdate,corrcode,prtyname,refno,remarks,sordno,projcode,brancode,vochtype,vochno) "
             mQuery = mQuery & "values (@p0,@p1,@p2,@p3,@p4,@p5,@p6,@p7,@p8,@p9,@p10,@p11,@p12,@p13,@p14)"
