@@ -75,7 +75,6 @@ Module GLModule
         If Not m_projid = 0 Then
             m_Qry = m_Qry & "and isnull(a.projcode,0)=" & m_projid & " "
         End If
-        m_AcctCodeDefined = Not Len(Trim(m_acctcode)) = 0
         If m_AcctCodeDefined = True Then
             m_Qry = m_Qry & "and a.acctcode='" & Replace(m_acctcode, "'", "''") & "' "
         End If

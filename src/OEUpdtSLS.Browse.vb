@@ -245,8 +245,6 @@ Partial Public Class OEUpdtSLS
             mFindQuery = mFindQuery & "order by a.vochdate,a.vochno "
         End If
 
-        ' This new table is replaced at once by getdata's result.
-        dtFindHelpData = New DataTable("FindHelpData")
         dtFindHelpData = getdata(dsnCompType, dsnCompStr, mFindQuery)
 
         ' Binding to DefaultView lets the grid sort and filter without touching the query.
@@ -318,7 +316,7 @@ Partial Public Class OEUpdtSLS
             ' The serial number is the row count before the add plus one: with 3 rows the new row
             ' gets 4. This holds because AllowUserToAddRows is False, so no placeholder row is
             ' counted.
-            .Rows.Add(New Object() {Val(DataGridView1.Rows.Count.ToString) + 1})
+            .Rows.Add(New Object() {DataGridView1.Rows.Count + 1})
             ' Column 1 is Material Center; new rows start with 1 there, as text, since Mono parses
             ' what is typed into a cell as the type of the value it holds.
             .Rows(.Rows.Count - 1).Cells(1).Value = "1"
@@ -348,7 +346,7 @@ Partial Public Class OEUpdtSLS
         With ColSlNo
             .HeaderText = "#."
             .Width = 35
-            ' Double matches the numeric serial number BAdd puts in this column.
+            ' Double holds the serial number that BAdd and PopulateDataGridView put in this column.
             .ValueType = GetType(Double)
             .ReadOnly = True
             .Frozen = False

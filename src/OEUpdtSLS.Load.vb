@@ -16,7 +16,7 @@ Partial Public Class OEUpdtSLS
             Case Keys.Return
                 ' The match is on the control's exact runtime type name, compared in upper case,
                 ' so a control derived from one of these types falls through to Case Else.
-                Select Case Me.ActiveControl.GetType().Name.Trim().ToString().ToUpper()
+                Select Case Me.ActiveControl.GetType().Name.ToUpper()
                     Case "NumericUpDown".ToUpper()
                         SendKeys.Send("{tab}")
                         ProcessCmdKey = True
@@ -64,7 +64,7 @@ Partial Public Class OEUpdtSLS
         sVochDesc = sMenudesc
         vochtype.Text = sVochType
         ' Formatting and parsing again keeps only the date, without the time of day.
-        mCurrDate = CDate(Format(Date.Now, sDtFormatMMM).ToString)
+        mCurrDate = CDate(Format(Date.Now, sDtFormatMMM))
         Me.KeyPreview = True
         detail_summary.Text = "SUMMARY"
         vochdate.Format = DateTimePickerFormat.Custom

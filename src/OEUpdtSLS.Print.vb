@@ -20,18 +20,17 @@ Partial Public Class OEUpdtSLS
         mPrepStmt = mPrepStmt & "a.footer1,a.footer2,a.footer3,a.footer4,a.footer5,a.cartamnt,"
         mPrepStmt = mPrepStmt & "b.tranno,b.locacode,b.itemcode,b.remarks as itemdesc"
 
-        mPrepStmt = mPrepStmt & (",d.packsize,d.pkngunit,")
-        mPrepStmt = mPrepStmt & ("b.qty,b.rate,b.amount,b.discpct,b.discamnt,b.staxpct,b.staxamnt,b.netamnt,")
-        mPrepStmt = mPrepStmt & ("a.cartcode as spercode,e.acctdesc as spername,isnull(a.cartamnt,0) as cartamnt ")
-        mPrepStmt = mPrepStmt & ("from ((((glmast a ")
-        mPrepStmt = mPrepStmt & ("left join ictran b on b.brancode=a.brancode and b.vochtype=a.vochtype and b.vochno=a.vochno) ")
-        mPrepStmt = mPrepStmt & ("left join glaccts c on c.brancode=a.brancode and c.acctcode=a.corrcode) ")
-        mPrepStmt = mPrepStmt & ("left join icitems d on d.itemcode=b.itemcode) ")
-        mPrepStmt = mPrepStmt & ("left join glaccts e on e.brancode=a.brancode and e.acctcode=a.cartcode) ")
-        mPrepStmt = mPrepStmt & ("where isnull(a.iscancel,0)<=0 and isnull(b.iscancel,0)<=0 ")
-        mPrepStmt = mPrepStmt & ("and a.brancode=@p0 and a.vochtype=@p1 ")
-        mPrepStmt = mPrepStmt & ("and a.vochno=@p2 ")
-        dtStat = New DataTable("RptTable")
+        mPrepStmt = mPrepStmt & ",d.packsize,d.pkngunit,"
+        mPrepStmt = mPrepStmt & "b.qty,b.rate,b.amount,b.discpct,b.discamnt,b.staxpct,b.staxamnt,b.netamnt,"
+        mPrepStmt = mPrepStmt & "a.cartcode as spercode,e.acctdesc as spername,isnull(a.cartamnt,0) as cartamnt "
+        mPrepStmt = mPrepStmt & "from ((((glmast a "
+        mPrepStmt = mPrepStmt & "left join ictran b on b.brancode=a.brancode and b.vochtype=a.vochtype and b.vochno=a.vochno) "
+        mPrepStmt = mPrepStmt & "left join glaccts c on c.brancode=a.brancode and c.acctcode=a.corrcode) "
+        mPrepStmt = mPrepStmt & "left join icitems d on d.itemcode=b.itemcode) "
+        mPrepStmt = mPrepStmt & "left join glaccts e on e.brancode=a.brancode and e.acctcode=a.cartcode) "
+        mPrepStmt = mPrepStmt & "where isnull(a.iscancel,0)<=0 and isnull(b.iscancel,0)<=0 "
+        mPrepStmt = mPrepStmt & "and a.brancode=@p0 and a.vochtype=@p1 "
+        mPrepStmt = mPrepStmt & "and a.vochno=@p2 "
         dtStat = getdata(dsnCompType, dsnCompStr, mPrepStmt, sBranCode, vochtype.Text, vochno.Text)
         If dtStat.Rows.Count <= 0 Then
             Me.Cursor = Cursors.Default
@@ -173,8 +172,8 @@ Partial Public Class OEUpdtSLS
             If invctype.Text = "SALESTAX" And Val(staxinvno.Text) <= 0 Then
                 Dim tmaxi As Double = 0
                 Dim dtInvoiceNo As DataTable
-                mQuery = ("select max(isnull(staxinvnumber,0)) as maxinvno ")
-                mQuery += ("from glmast ")
+                mQuery = "select max(isnull(staxinvnumber,0)) as maxinvno "
+                mQuery += "from glmast "
                 mQuery += "where (iscancel is null or iscancel<=0) and  brancode=@p0 and vochtype=@p1 and staxinvno is not null "
                 dtInvoiceNo = getdata(dsnCompType, dsnCompStr, mQuery, sBranCode, vochtype.Text)
                 If dtInvoiceNo.Rows.Count >= 1 Then
@@ -192,8 +191,8 @@ Partial Public Class OEUpdtSLS
             If invctype.Text = "SRB" And Val(srbinvno.Text) <= 0 Then
                 Dim tmaxi As Double = 0
                 Dim dtInvoiceNo As DataTable
-                mQuery = ("select max(isnull(srbinvnumber,0)) as maxinvno ")
-                mQuery += ("from glmast ")
+                mQuery = "select max(isnull(srbinvnumber,0)) as maxinvno "
+                mQuery += "from glmast "
                 mQuery += "where (iscancel is null or iscancel<=0) and brancode=@p0 and vochtype=@p1 and srbinvno is not null "
                 dtInvoiceNo = getdata(dsnCompType, dsnCompStr, mQuery, sBranCode, vochtype.Text)
                 If dtInvoiceNo.Rows.Count >= 1 Then

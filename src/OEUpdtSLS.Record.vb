@@ -20,7 +20,6 @@ Partial Public Class OEUpdtSLS
             corrdesc.Text = ""
             prtyname.Text = ""
             tamount.Text = 0
-            tamount.Text = 0
             tdiscamnt.Text = 0
             tstaxamnt.Text = 0
             remarks.Text = ""
@@ -52,7 +51,7 @@ Partial Public Class OEUpdtSLS
                             vochno.Text = "**NEW**"
                             ' An invoice started from an order is dated now, replacing the
                             ' mCurrDate set just above.
-                            vochdate.Value = Format(Now, sDtFormatMMM).ToString
+                            vochdate.Value = Format(Now, sDtFormatMMM)
                             corrcode.Text = IIf(IsDBNull(dtTemp.Rows(0)("corrcode")), "", dtTemp.Rows(0)("corrcode"))
                             prtyname.Text = IIf(IsDBNull(dtTemp.Rows(0)("prtyname")), "", dtTemp.Rows(0)("prtyname"))
                             refno.Text = IIf(IsDBNull(dtTemp.Rows(0)("refno")), "", dtTemp.Rows(0)("refno"))
@@ -83,7 +82,7 @@ Partial Public Class OEUpdtSLS
                 If dtTemp1.Rows.Count >= 1 Then
                     isCancel.Visible = If(IsDBNull(dtTemp1.Rows(0)("iscancel")), False, IIf(dtTemp1.Rows(0)("iscancel") <= 0, False, True))
                     vochno.Text = IIf(IsDBNull(dtTemp1.Rows(0)("vochno")), "", dtTemp1.Rows(0)("vochno"))
-                    vochdate.Value = Format(dtTemp1.Rows(0)("vochdate"), sDtFormatMMM).ToString
+                    vochdate.Value = Format(dtTemp1.Rows(0)("vochdate"), sDtFormatMMM)
                     corrcode.Text = IIf(IsDBNull(dtTemp1.Rows(0)("corrcode")), "", dtTemp1.Rows(0)("corrcode"))
                     prtyname.Text = IIf(IsDBNull(dtTemp1.Rows(0)("prtyname")), "", dtTemp1.Rows(0)("prtyname"))
                     refno.Text = IIf(IsDBNull(dtTemp1.Rows(0)("refno")), "", dtTemp1.Rows(0)("refno"))
@@ -135,7 +134,6 @@ Partial Public Class OEUpdtSLS
             corrdesc.Text = IIf(IsDBNull(dtTemp2.Rows(0)("acctdesc")), "", dtTemp2.Rows(0)("acctdesc"))
         End If
         Dim curbal As Double
-        curbal = 0
         ' Val returns 0 when no project is selected.
         curbal = GetAcctBal(corrcode.Text, vochdate.Value, vochtype.Text & vochno.Text, Val(projdesc.SelectedValue))
 
